@@ -29,6 +29,10 @@ Friend Class DownLoad_Form
 
 #Region " Private mCancelReceive As frmCansel "
     Private WithEvents mCancelReceive As frmCansel
+
+    Private Sub mCancelReceive_CancelRequest() Handles mCancelReceive.CancelRequest
+        CanselSend = True
+    End Sub
 #End Region
 
 #Region " Private Function SendAllList(ByRef lastID As Short) As Short "
@@ -556,9 +560,9 @@ ErrorHandler:
         Me.CommonDialog1Save.FileName = ""
         Me.CommonDialog1Open.ShowReadOnly = False
         Me.CommonDialog1Open.Filter = "s ファイル (*.s)|*.s|テキスト ファイル (*.txt)|*.txt|すべての" & _
-            "ファイル (*.*)|*.*|"
+            "ファイル (*.*)|*.*"
         Me.CommonDialog1Save.Filter = "s ファイル (*.s)|*.s|テキスト ファイル (*.txt)|*.txt|すべての" & _
-            "ファイル (*.*)|*.*|"
+            "ファイル (*.*)|*.*"
         Me.CommonDialog1Open.FilterIndex = 1
         Me.CommonDialog1Save.FilterIndex = 1
 
