@@ -35,9 +35,14 @@ Friend Class Answers
     Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
         If answered IsNot Nothing AndAlso Not answered.Visible Then answered = Nothing
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not f.Visible OrElse f Is answered Then Continue For
+            Dim progress As frmCansel = TryCast(f, frmCansel)
+            If progress IsNot Nothing AndAlso CancelAtLine > 0 AndAlso progress.ProgressBar1.Value >= CancelAtLine Then
+                CancelAtLine = 0
+                progress.Cancel_Button.PerformClick()
+            End If
+            If Not f.Visible OrElse Not f.Modal OrElse f Is answered Then Continue For
+            answered = f
             Dim name As String = f.GetType().Name
-            If name <> "frmCansel" Then answered = f
             If name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", Hidden).GetValue(f)))
                 f.Close()
@@ -45,12 +50,6 @@ Friend Class Answers
                 Guides.Add(name)
                 Dim text As String = If(guideButtons.Count > 0, guideButtons.Dequeue(), If(name = "Guide4_Form", "閉じる", "次へ"))
                 f.Controls.OfType(Of Button)().First(Function(b) b.Text = text).PerformClick()
-            ElseIf TypeOf f Is frmCansel Then
-                Dim progress As frmCansel = DirectCast(f, frmCansel)
-                If CancelAtLine > 0 AndAlso progress.ProgressBar1.Value >= CancelAtLine Then
-                    CancelAtLine = 0
-                    progress.Cancel_Button.PerformClick()
-                End If
             ElseIf name = "DialogForm" Then
                 Dim dialog As Object = f.GetType().GetField("owner", Hidden).GetValue(f)
                 Dim field = Function(n As String) GetType(FileDialog).GetField(n, Hidden).GetValue(dialog)
