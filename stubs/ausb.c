@@ -64,6 +64,12 @@ static int good_record(const char *s, size_t n)
     return (size_t)(hex(s[2]) * 16 + hex(s[3])) * 2 == n - 4 && (sum & 0xFF) == 0xFF;
 }
 
+static void drop_block(void)
+{
+    block_len = 0;
+    block_bad = 0;
+}
+
 static void keep_block(void)
 {
     const char *out = getenv("AUSB_OUT");
@@ -90,8 +96,7 @@ int ausb_dlopen(int *hdev, int myno)
         return 2;
     *hdev = own_id();
     opened = 1;
-    block_len = 0;
-    block_bad = 0;
+    drop_block();
     blocks = 0;
     state = 0;
     return 0;
@@ -123,8 +128,7 @@ int ausb_dlwrite(int hdev, int buffer, int count)
         blocks++;
         state = 3;
     }
-    block_len = 0;
-    block_bad = 0;
+    drop_block();
     return 0;
 }
 
@@ -157,8 +161,7 @@ int ausb_dlclose(int hdev)
     if (!opened)
         return 1;
     opened = 0;
-    block_len = 0;
-    block_bad = 0;
+    drop_block();
     return 0;
 }
 
