@@ -106,9 +106,10 @@ Friend Class DownLoad_Form
                 Exit For
             End If
             ' CanselSend is checked only between steps, so a cancel takes effect after the current
-            ' request or file. ret keeps the value of the last step.
+            ' request or file, and the download ends as NG.
             If (CanselSend) Then
                 Application.DoEvents()
+                ret = NG
                 Exit For
             End If
             Application.DoEvents()
@@ -132,6 +133,7 @@ Friend Class DownLoad_Form
             Application.DoEvents()
             If (CanselSend) Then
                 Application.DoEvents()
+                ret = NG
                 Exit For
             End If
 
@@ -213,8 +215,8 @@ FunctionEND:
         Dim retcnt As Long
 
         retcnt = 0
-        ' Entry i of LoadFileNameList and LoadFileName(i) must name the same file. LoadFileName
-        ' holds indexes 0 to 12, so the list can hold at most 13 files.
+        ' Entry i of LoadFileNameList and LoadFileName(i) must name the same file. ReadMyIni
+        ' grows LoadFileName past index 12 when the INI lists more files.
         For i = 0 To CInt(LoadFileNameList.Items.Count - 1)
             pass = LoadFilePath & "\" & LoadFileName(i)
             retcnt = retcnt + countFileLine(pass)
@@ -225,8 +227,8 @@ FunctionEND:
     End Function
 #End Region
 
-#Region " Private countFileLine(ByRef fname As String) As Short "
-    Private Function countFileLine(ByRef fname As String) As Short
+#Region " Private countFileLine(ByRef fname As String) As Integer "
+    Private Function countFileLine(ByRef fname As String) As Integer
         ' ファイル内の行数を求める
 
         Dim dmy As String
@@ -247,7 +249,7 @@ FunctionEND:
 ' which is 0 for a missing file.
 ErrorHandler:
         FileClose((filehandle))
-        countFileLine = CShort(cnt)
+        countFileLine = cnt
     End Function
 #End Region
 
@@ -306,8 +308,10 @@ ErrorHandler:
             rec = Loc(filehandle)
         End While
 
-' Also runs on normal exit: it clears the second status panel and closes the file.
+' Also runs on normal exit: it clears the second status panel and closes the file. After an
+' error the result is NG.
 ErrorHandler:
+        If (Err.Number <> 0) Then retcode = NG
         strbuf = ""
         DispStatusMsg2(strbuf)
         FileClose((filehandle))
@@ -366,14 +370,13 @@ ErrorHandler:
 
         Dim strVer As String = "Other Version"
 
-        ' Settings are read from the Resources subfolder, while saveINIfile_Button_Click writes to
-        ' the application folder itself.
+        ' Settings are read from the Resources subfolder, where saveINIfile_Button_Click writes them.
         myIniName = My.Application.Info.DirectoryPath & "\Resources\" & "DLtool.ini"
 
         ClearAllStatusMsg()
         retcode = ReadMyIni(myIniName, LoadFilePath, Me.LoadFileNameList, Me.LoadFileName, strVer)
 
-        ' The default name is added after any names the INI read loaded before it failed.
+        ' The default name replaces any names the INI read loaded before it failed.
         If (retcode = NG) Then
             Call makeDefaultINIfile()
         End If
@@ -382,9 +385,8 @@ ErrorHandler:
         If (LoadFilePath = "") Then LoadFilePath = My.Application.Info.DirectoryPath & "\Resources"
 
         refineDispParam(LoadFilePath, LoadFileName(0))
-        ' Needs at least one file entry. An INI with an empty [FileName] section leaves the list
-        ' empty, and this assignment then throws.
-        Me.LoadFileNameList.SelectedIndex = 0
+        ' An INI with an empty [FileName] section leaves the list empty, with nothing to select.
+        If (Me.LoadFileNameList.Items.Count > 0) Then Me.LoadFileNameList.SelectedIndex = 0
 
 
         Me.AdrList.Items.Add("指定しない")
@@ -400,6 +402,7 @@ ErrorHandler:
 #Region " Private Sub makeDefaultINIfile() "
     Private Sub makeDefaultINIfile()
         LoadFilePath = My.Application.Info.DirectoryPath
+        LoadFileNameList.Items.Clear()
         LoadFileNameList.Items.Add("S_ROM.s")
         LoadFileName(0) = "S_ROM.s"
     End Sub
@@ -635,7 +638,8 @@ ChgDir_Cancel:
             If junk = 2 Then
 
                 DLlist.items.add(strbuf)
-                ' A 14th name overflows fname and ends on the NoIniFile path, which returns NG.
+                ' fname grows with the list, so each name keeps its slot.
+                If (cnt > UBound(fname)) Then ReDim Preserve fname(cnt)
                 fname(cnt) = strbuf
                 cnt = CShort(cnt + 1)
             ElseIf junk = 1 Then
@@ -664,10 +668,11 @@ NoIniFile:
     Private Sub saveINIfile_Button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles saveINIfile_Button.Click
         Dim strbuf As String
         ClearAllStatusMsg()
-        strbuf = My.Application.Info.DirectoryPath & "\" & MyIni
-        Call SaveINIfile(strbuf)
-        strbuf = (My.Resources.MSG_INI_SAVED)
-        DispStatusMsg(strbuf)
+        strbuf = My.Application.Info.DirectoryPath & "\Resources\" & MyIni
+        If (SaveINIfile(strbuf) = OK) Then
+            strbuf = (My.Resources.MSG_INI_SAVED)
+            DispStatusMsg(strbuf)
+        End If
     End Sub
 #End Region
 
@@ -680,7 +685,7 @@ NoIniFile:
 
         fnum = CShort(FreeFile())
         FileOpen((fnum), s, OpenMode.Output)
-        ' No [Version] section is written, so a file saved here carries no version text.
+        ' The [Version] section keeps the version text shown, as the file is read again at start.
         PrintLine((fnum), "[Directory]")
         PrintLine((fnum), LoadFilePath)
 
@@ -693,6 +698,8 @@ NoIniFile:
             icnt = CShort(icnt + 1)
             Application.DoEvents()
         End While
+        PrintLine((fnum), "[Version]")
+        PrintLine((fnum), spRevLabel.Text)
         FileClose((fnum))
         SaveINIfile = OK
         Exit Function

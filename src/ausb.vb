@@ -49,7 +49,7 @@ Module ausb
     '------------------------------------------------------------
     'int ausb_read(long lnghDev,unsigned char *lpRdBuffer,long lngCnt,long *lngRdCnt);	// for VC
     'declares at VB(When the return code is returned.(VB)
-    Declare Function ausb_read32 Lib "ausb.dll" Alias "ausb_read" (ByVal lnghDev As Integer, ByRef lngpRdBuffer As Integer, ByVal lngCnt As Integer, ByRef lngRdCnt As Integer) As Integer
+    Declare Function ausb_read32 Lib "ausb.dll" Alias "ausb_read" (ByVal lnghDev As Integer, ByVal lngpRdBuffer As Integer, ByVal lngCnt As Integer, ByRef lngRdCnt As Integer) As Integer
 
     'ausb_clear     : Do a device clear to the specified system.
     '------------------------------------------------------------
@@ -190,9 +190,8 @@ Module ausb
         ' Cleared first, so on any nonzero return the caller gets an empty string.
         strReadDt = ""
         If (lngReturn = 0) Then
-            ' Copies indexes 0 through lngRdCnt, that is lngRdCnt+1 characters; for example,
-            ' lngRdCnt = 4 gives 5 characters.
-            For i = 0 To lngRdCnt
+            ' Copies indexes 0 through lngRdCnt-1, the lngRdCnt characters received.
+            For i = 0 To lngRdCnt - 1
                 strReadDt = strReadDt & Chr(ByRdDt(i))
             Next i
         End If

@@ -61,6 +61,20 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
+    Public Sub DownloadSendsMoreThanThirteenFiles()
+        Dim names As String() = Enumerable.Range(1, 14).Select(Function(n) n & ".s").ToArray()
+        For Each name As String In names
+            WriteFile(name, Data1)
+        Next
+        Using window As DownLoad_Form = Start({"[Directory]", dir, "[FileName]"}.Concat(names).ToArray())
+            Download(window)
+
+            Assert.Equal(String.Concat(Enumerable.Repeat(Data1 & vbCrLf, 14)), File.ReadAllText(target))
+            Assert.Equal(AppText.ST_RESULT_OK, window.StatusBar1.Items(0).Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MissingFileSendsNothing()
         Using window As DownLoad_Form = Start("[Directory]", dir, "[FileName]", "gone.s")
             Dim answers As Answers = Download(window)
@@ -72,15 +86,18 @@ Public Class DownloadTests
         End Using
     End Sub
 
-    ' An ID that no device has, the target not in download mode (three tries), a bad checksum.
+    ' An ID that no device has, the target not in download mode (three tries), a bad checksum, a file
+    ' that another program holds open.
     <Theory>
     <InlineData(5, Nothing, Data1, "MSG_CANT_CONNECT")>
     <InlineData(0, "normal", Data1, "MSG_CONFIRM_MODE")>
     <InlineData(0, Nothing, "S1131000000102030405060708090A0B0C0D0E0F65", "MSG_ERR_FROM_TARGET")>
-    Public Sub FailedDownloadIsReportedAndTheTargetKeepsNothing(id As Integer, mode As String, record As String, message As String)
-        WriteFile("a.s", Header, record, Ending)
+    <InlineData(0, Nothing, Data1, "MSG_ERR_IN_TRANSFER_FILE", True)>
+    Public Sub FailedDownloadIsReportedAndTheTargetKeepsNothing(id As Integer, mode As String, record As String, message As String, Optional heldOpen As Boolean = False)
+        Dim source As String = WriteFile("a.s", Header, record, Ending)
         Environment.SetEnvironmentVariable("AUSB_MODE", mode)
-        Using window As DownLoad_Form = Start("[Directory]", dir, "[FileName]", "a.s")
+        Using window As DownLoad_Form = Start("[Directory]", dir, "[FileName]", "a.s"),
+              holder As FileStream = If(heldOpen, New FileStream(source, FileMode.Open, FileAccess.Read, FileShare.None), Nothing)
             window.AdrList.SelectedIndex = id
             Dim answers As Answers = Download(window)
 
@@ -91,14 +108,16 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
-    Public Sub CancelEndsTheTransferBeforeTheLastLine()
-        WriteFile("a.s", {Header}.Concat(Enumerable.Repeat(Data1, 300)).Concat({Ending}).ToArray())
+    Public Sub CancelEndsTheTransferOfALongFileAsFailed()
+        ' More lines than a Short holds.
+        WriteFile("a.s", {Header}.Concat(Enumerable.Repeat(Data1, 33000)).Concat({Ending}).ToArray())
         Using window As DownLoad_Form = Start("[Directory]", dir, "[FileName]", "a.s", "a.s")
             Dim answers As Answers = Download(window, cancelAtLine:=1)
 
             Assert.Equal(0, answers.CancelAtLine)
             Assert.Empty(answers.Messages)
             Assert.False(File.Exists(target))
+            AssertFailed(window, "a.s")
             Assert.Contains("Guide4_Form", answers.Guides)
         End Using
     End Sub

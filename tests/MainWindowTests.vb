@@ -18,6 +18,14 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub StartWithAnEmptyFileListShowsTheWindow()
+        Using window As DownLoad_Form = Start("[Directory]", NewFolder(), "[FileName]", "[Version]", "Ver.2.10")
+            Assert.Empty(window.LoadFileNameList.Items)
+            Assert.Equal("Ver.2.10", window.spRevLabel.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StartWithoutSettingsFileListsTheDefaultFile()
         Using window As DownLoad_Form = Start(Nothing)
             Assert.Equal(AppText.MSG_INI_NOT_FOUND, window.StatusBar1.Items(0).Text)
@@ -26,14 +34,18 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub SaveSettingsWritesFolderAndFilesBesideTheProgram()
+    Public Sub SaveSettingsWritesFolderAndFilesOrSaysItCannot()
         Dim dir As String = NewFolder()
-        Dim saved As String = Path.Combine(Program.Folder, "DLtool.ini")
-        File.Delete(saved)
-        Using window As DownLoad_Form = Start("[Directory]", dir, "[FileName]", "a.s", "b.s")
+        Using window As DownLoad_Form = Start("[Directory]", dir, "[FileName]", "a.s", "b.s", "[Version]", "Ver.2.10")
             window.saveINIfile_Button.PerformClick()
-            Assert.Equal({"[Directory]", dir, "[FileName]", "a.s", "b.s"}, File.ReadAllLines(saved))
+            Assert.Equal({"[Directory]", dir, "[FileName]", "a.s", "b.s", "[Version]", "Ver.2.10"}, File.ReadAllLines(SettingsFile))
             Assert.Equal(AppText.MSG_INI_SAVED, window.StatusBar1.Items(0).Text)
+
+            ' Another program holds the settings file open.
+            Using New FileStream(SettingsFile, FileMode.Open, FileAccess.Read, FileShare.None)
+                window.saveINIfile_Button.PerformClick()
+            End Using
+            Assert.Equal(AppText.MSG_INI_CANNOT_SAVED, window.StatusBar1.Items(0).Text)
         End Using
     End Sub
 
@@ -52,9 +64,12 @@ Public Class MainWindowTests
                 window.ChgDir_Button.PerformClick()
             End Using
             Assert.Equal(other, window.ObjDir_txt.Text)
-            ' The load folder itself changed: settings saved now name it.
+            ' The load folder itself changed: settings saved now name it at the next start.
             window.saveINIfile_Button.PerformClick()
-            Assert.Equal(other, File.ReadAllLines(Path.Combine(Program.Folder, "DLtool.ini"))(1))
+        End Using
+        Using restarted As New DownLoad_Form()
+            restarted.Show()
+            Assert.Equal(other, restarted.ObjDir_txt.Text)
         End Using
     End Sub
 
