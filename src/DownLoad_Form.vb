@@ -45,14 +45,14 @@ Friend Class DownLoad_Form
         Dim retstr As String
 
         Dim cnt1 As Short
-        Dim accesstimeOut As Byte
+        Dim block_num As Byte
         Dim accessStatus As Byte
 
         Dim All As Integer
         Dim temp As Integer
 
-        Dim pass As String
-        Dim able_block_num As Byte
+        Dim filePath As String
+        Dim target_state As Byte
         Dim set_block_num As Byte
 
 
@@ -119,13 +119,13 @@ Friend Class DownLoad_Form
             ' Block count before the file is sent. The result poll below waits for the count to
             ' rise past this value.
             set_block_num = CByte((accessStatus / &H10%))
-            pass = LoadFilePath & "\" & LoadFileName(i)
+            filePath = LoadFilePath & "\" & LoadFileName(i)
 
             retstr = (My.Resources.ST_FILE_IN_TRANSFER & " / " & LoadFileName(i))
             DispStatusMsg(retstr)
             Application.DoEvents()
 
-            If (SendFile(pass) = NG) Then
+            If (SendFile(filePath) = NG) Then
                 MsgBox((My.Resources.MSG_ERR_IN_TRANSFER_FILE), (MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation), (My.Resources.MYNAME))
                 ret = NG
                 Exit For
@@ -162,21 +162,21 @@ Friend Class DownLoad_Form
                 ' The status byte packs two fields: the low nibble is the target's state code, and
                 ' the status divided by 16 is a block count. For &H31 the state is 1 and the count
                 ' is 49 / 16 = 3.0625, which CByte makes 3.
-                able_block_num = CByte(accessStatus And &HF%)
-                accesstimeOut = CByte(accessStatus / &H10%)
+                target_state = CByte(accessStatus And &HF%)
+                block_num = CByte(accessStatus / &H10%)
                 If (ret = OK) Then
-                    If (able_block_num = &H2%) Then
+                    If (target_state = &H2%) Then
                         MsgBox((My.Resources.MSG_ERR_FROM_TARGET), (MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation), (My.Resources.MYNAME))
                         ret = NG
                         GoTo FunctionEND
-                    ElseIf (able_block_num = &H3%) Then
+                    ElseIf (target_state = &H3%) Then
                         Exit Do
-                    ElseIf (set_block_num < accesstimeOut) Then
+                    ElseIf (set_block_num < block_num) Then
                         Exit Do
                     End If
                     ' State 0 marks this poll as failed. If the polls run out, the outcome is that
                     ' of the last poll.
-                    If (able_block_num = 0) Then
+                    If (target_state = 0) Then
                         ret = NG
                     End If
                     Call MyGlobal.Sleep(500)
@@ -210,7 +210,7 @@ FunctionEND:
     Private Function countAllDLfiles() As Long
         ' 全ファイルの行数を求める
 
-        Dim pass As String
+        Dim filePath As String
         Dim i As Integer
         Dim retcnt As Long
 
@@ -218,8 +218,8 @@ FunctionEND:
         ' Entry i of LoadFileNameList and LoadFileName(i) must name the same file. ReadMyIni
         ' grows LoadFileName past index 12 when the INI lists more files.
         For i = 0 To CInt(LoadFileNameList.Items.Count - 1)
-            pass = LoadFilePath & "\" & LoadFileName(i)
-            retcnt = retcnt + countFileLine(pass)
+            filePath = LoadFilePath & "\" & LoadFileName(i)
+            retcnt = retcnt + countFileLine(filePath)
         Next
 
         countAllDLfiles = retcnt
@@ -341,18 +341,18 @@ ErrorHandler:
 
         Dim retcode As String
         Dim i As Short
-        Dim pass As String
+        Dim filePath As String
 
         CheckAllFile = OK
 
         For i = 0 To CShort(LoadFileNameList.Items.Count - 1)
-            pass = LoadFilePath & "\" & LoadFileName(i)
+            filePath = LoadFilePath & "\" & LoadFileName(i)
             ' Dir returns "" when nothing matches. The check stops at the first missing file and
             ' shows its full path.
-            retcode = Dir(pass)
+            retcode = Dir(filePath)
 
             If retcode = "" Then
-                MsgBox((My.Resources.MSG_ERR_FILE_NOTFOUND & vbCrLf & pass), _
+                MsgBox((My.Resources.MSG_ERR_FILE_NOTFOUND & vbCrLf & filePath), _
                 (MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation), (My.Resources.MYNAME))
                 CheckAllFile = NG
                 Exit For
@@ -604,11 +604,11 @@ ChgDir_Cancel:
         Dim fnum As Short
         Dim strbuf As String
         Dim tname As String
-        Dim junk As Short
+        Dim section As Short
         Dim cnt As Short
 
         fnum = CShort(FreeFile())
-        junk = 0
+        section = 0
         cnt = 0
 
         FileOpen((fnum), iniFname, OpenMode.Input, OpenAccess.Read)
@@ -620,32 +620,32 @@ ChgDir_Cancel:
             ' Section headers must match exactly. Lines before the first header are ignored, and
             ' lines starting with ";" are comments.
             If strbuf = "[Directory]" Then
-                junk = 1
+                section = 1
                 GoTo CONTINUE_EXIT
             End If
             If strbuf = "[FileName]" Then
-                junk = 2
+                section = 2
                 GoTo CONTINUE_EXIT
             End If
             If strbuf = "[Version]" Then
-                junk = 3
+                section = 3
                 GoTo CONTINUE_EXIT
             End If
             tname = Mid(strbuf, 1, 1)
             If tname = ";" Then
                 GoTo CONTINUE_EXIT
             End If
-            If junk = 2 Then
+            If section = 2 Then
 
                 DLlist.items.add(strbuf)
                 ' fname grows with the list, so each name keeps its slot.
                 If (cnt > UBound(fname)) Then ReDim Preserve fname(cnt)
                 fname(cnt) = strbuf
                 cnt = CShort(cnt + 1)
-            ElseIf junk = 1 Then
+            ElseIf section = 1 Then
                 ' Only the last [Directory] line is kept.
                 dirname = strbuf
-            ElseIf junk = 3 Then
+            ElseIf section = 3 Then
                 strVer = strbuf
             End If
 

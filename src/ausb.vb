@@ -97,7 +97,7 @@ Module ausb
     '------------------------------------------------------------
     'int ausb_cntwrt(long lnghDev,unsigned char *bytDt,long lngCnt,unsigned char *bytRdDt);
     'declares at VB(When the return code is returned.(VB)
-    Declare Function ausb_cntwrt32 Lib "ausb.dll" Alias "ausb_cntwrt" (ByVal lnghDev As Integer, ByVal lngpBuffer As Integer, ByVal lngRdCnt As Integer, ByVal p3 As Integer) As Integer
+    Declare Function ausb_cntwrt32 Lib "ausb.dll" Alias "ausb_cntwrt" (ByVal lnghDev As Integer, ByVal lngpBuffer As Integer, ByVal lngCnt As Integer, ByVal lngpRdBuffer As Integer) As Integer
 
     'ausb_dlstart   : Initializes the USB data downloader.(boot mode operation)
     '------------------------------------------------------------
