@@ -39,17 +39,13 @@ Friend Class DownLoad_Form
     Private Function SendAllList(ByRef lastID As Short) As Short
 
         Dim ret As Short
-        Dim cnt As Short
         Dim i As Short
-
-        Dim retstr As String
 
         Dim cnt1 As Short
         Dim block_num As Byte
         Dim accessStatus As Byte
 
         Dim All As Integer
-        Dim temp As Integer
 
         Dim filePath As String
         Dim target_state As Byte
@@ -61,10 +57,9 @@ Friend Class DownLoad_Form
         lastID = 0
         SendAllList = OK
 
-        temp = AdrList.SelectedIndex
         ' Index 0 of AdrList is the "指定しない" entry and indexes 1 to 127 hold those numbers, so the
         ' index passed equals the chosen number.
-        ret = MyUsb.USBopen(temp, MyGlobal.hUSB)
+        ret = MyUsb.USBopen(AdrList.SelectedIndex, MyGlobal.hUSB)
         If (ret = NG) Then
             MsgBox((My.Resources.MSG_CANT_CONNECT), (MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation), (My.Resources.MYNAME))
             Return (NG)
@@ -75,22 +70,19 @@ Friend Class DownLoad_Form
         mCancelReceive = New frmCansel
         mCancelReceive.Show()
         All = CInt(countAllDLfiles())
-        temp = 0
         ' The progress range is the total line count of all files. SendFile steps it once per line
         ' sent.
-        mCancelReceive.SetMaxMin(temp, All)
+        mCancelReceive.SetMaxMin(0, All)
 
         For i = 0 To LoadFileNameList.Items.Count - 1
             lastID = i
-            retstr = (My.Resources.ST_REQUEST_DOWNLOAD)
-            DispStatusMsg(retstr)
+            DispStatusMsg(My.Resources.ST_REQUEST_DOWNLOAD)
             Application.DoEvents()
             cnt1 = 0
             ' Up to 3 tries, 500 ms apart, for the target to report status 1. ret is forced to NG
             ' on each miss, so running out of tries counts as failure.
             Do
-                temp = 1
-                ret = MyUsb.sendRequest(temp, accessStatus)
+                ret = MyUsb.sendRequest(1, accessStatus)
                 If (ret = NG) Then
                     Exit Do
                 End If
@@ -113,16 +105,14 @@ Friend Class DownLoad_Form
                 Exit For
             End If
             Application.DoEvents()
-            temp = 2
-            ret = MyUsb.sendRequest(temp, accessStatus)
+            ret = MyUsb.sendRequest(2, accessStatus)
             If (ret = NG) Then Exit For
             ' Block count before the file is sent. The result poll below waits for the count to
             ' rise past this value.
             set_block_num = CByte((accessStatus / &H10%))
             filePath = LoadFilePath & "\" & LoadFileName(i)
 
-            retstr = (My.Resources.ST_FILE_IN_TRANSFER & " / " & LoadFileName(i))
-            DispStatusMsg(retstr)
+            DispStatusMsg(My.Resources.ST_FILE_IN_TRANSFER & " / " & LoadFileName(i))
             Application.DoEvents()
 
             If (SendFile(filePath) = NG) Then
@@ -138,8 +128,7 @@ Friend Class DownLoad_Form
             End If
 
             Application.DoEvents()
-            retstr = (My.Resources.ST_TERMINATE_TRANSFER_MESSAGE)
-            DispStatusMsg(retstr)
+            DispStatusMsg(My.Resources.ST_TERMINATE_TRANSFER_MESSAGE)
             ret = SendEndMsg()
 
             If (ret = NG) Then
@@ -148,8 +137,7 @@ Friend Class DownLoad_Form
                 Exit For
             End If
 
-            retstr = (My.Resources.ST_CHECK_DOWNLOAD_RESULT)
-            DispStatusMsg(retstr)
+            DispStatusMsg(My.Resources.ST_CHECK_DOWNLOAD_RESULT)
 
             Application.DoEvents()
             cnt1 = 0
@@ -157,8 +145,7 @@ Friend Class DownLoad_Form
             ' past the generic result message. State 3, or a block count higher than before the
             ' send, ends the poll as done.
             Do
-                temp = 2
-                ret = MyUsb.sendRequest(temp, accessStatus)
+                ret = MyUsb.sendRequest(2, accessStatus)
                 ' The status byte packs two fields: the low nibble is the target's state code, and
                 ' the status divided by 16 is a block count. For &H31 the state is 1 and the count
                 ' is 49 / 16 = 3.0625, which CByte makes 3.
@@ -231,7 +218,6 @@ FunctionEND:
     Private Function countFileLine(ByRef fname As String) As Integer
         ' ファイル内の行数を求める
 
-        Dim dmy As String
         Dim filehandle As Short
         Dim cnt As Integer
         On Error GoTo ErrorHandler
@@ -240,7 +226,7 @@ FunctionEND:
         FileOpen(filehandle, fname, OpenMode.Input)
 
         Do While Not EOF(filehandle)
-            dmy = LineInput(filehandle)
+            LineInput(filehandle)
             Application.DoEvents()
             cnt = cnt + 1
         Loop
@@ -256,8 +242,6 @@ ErrorHandler:
 #Region " Private Function SendFile(ByRef fname As String) As Short "
     Private Function SendFile(ByRef fname As String) As Short
 
-        Dim retstr As String
-        Dim cancelcheck As Short
         Dim filehandle As Short
         Dim rec As Integer
         Dim strbuf As String
@@ -312,8 +296,7 @@ ErrorHandler:
 ' error the result is NG.
 ErrorHandler:
         If (Err.Number <> 0) Then retcode = NG
-        strbuf = ""
-        DispStatusMsg2(strbuf)
+        DispStatusMsg2("")
         FileClose((filehandle))
         SendFile = retcode
     End Function
@@ -324,11 +307,8 @@ ErrorHandler:
     ''' An empty write marks the end of the file for the target.
     ''' </summary>
     Public Function SendEndMsg() As Short
-        Dim strbuf As String
-
         SendEndMsg = OK
-        strbuf = ""
-        If (ausb.ausb_dlwrite(MyGlobal.hUSB, strbuf) <> OK) Then
+        If (ausb.ausb_dlwrite(MyGlobal.hUSB, "") <> OK) Then
             MsgBox((My.Resources.MSG_ERR_STOP_TRANSFER), (MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation), (My.Resources.MYNAME))
             SendEndMsg = NG
         End If
@@ -339,7 +319,6 @@ ErrorHandler:
     Public Function CheckAllFile() As Short
         ' ダウンロードファイルが存在するかチェックする
 
-        Dim retcode As String
         Dim i As Short
         Dim filePath As String
 
@@ -349,9 +328,7 @@ ErrorHandler:
             filePath = LoadFilePath & "\" & LoadFileName(i)
             ' Dir returns "" when nothing matches. The check stops at the first missing file and
             ' shows its full path.
-            retcode = Dir(filePath)
-
-            If retcode = "" Then
+            If Dir(filePath) = "" Then
                 MsgBox((My.Resources.MSG_ERR_FILE_NOTFOUND & vbCrLf & filePath), _
                 (MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation), (My.Resources.MYNAME))
                 CheckAllFile = NG
@@ -510,8 +487,6 @@ ErrorHandler:
     Private Sub StartDownload()
         Dim retcode As Short
 
-        Dim strbuf As String
-
         Dim lastID As Short
 
         ' The main form is disabled during the transfer. The cancel window is a separate form and
@@ -532,13 +507,10 @@ ErrorHandler:
 
         ' When CheckAllFile fails, SendAllList is not run and lastID is still 0.
         If (retcode <> OK) Then
-            strbuf = (My.Resources.ST_RESULT_NG)
-            DispStatusMsg(strbuf)
-            strbuf = (LoadFileName(lastID) & " " & My.Resources.ST_ERR_IN_TRANSFER_FILE)
-            DispStatusMsg2(strbuf)
+            DispStatusMsg(My.Resources.ST_RESULT_NG)
+            DispStatusMsg2(LoadFileName(lastID) & " " & My.Resources.ST_ERR_IN_TRANSFER_FILE)
         Else
-            strbuf = (My.Resources.ST_RESULT_OK)
-            DispStatusMsg(strbuf)
+            DispStatusMsg(My.Resources.ST_RESULT_OK)
         End If
 
         StopTime_Label.Text = CStr(Now)
@@ -603,7 +575,6 @@ ChgDir_Cancel:
 
         Dim fnum As Short
         Dim strbuf As String
-        Dim tname As String
         Dim section As Short
         Dim cnt As Short
 
@@ -631,8 +602,7 @@ ChgDir_Cancel:
                 section = 3
                 GoTo CONTINUE_EXIT
             End If
-            tname = Mid(strbuf, 1, 1)
-            If tname = ";" Then
+            If Mid(strbuf, 1, 1) = ";" Then
                 GoTo CONTINUE_EXIT
             End If
             If section = 2 Then
@@ -657,8 +627,7 @@ CONTINUE_EXIT:
 
 NoIniFile:
         FileClose((fnum))
-        strbuf = (My.Resources.MSG_INI_NOT_FOUND)
-        DispStatusMsg(strbuf)
+        DispStatusMsg(My.Resources.MSG_INI_NOT_FOUND)
         ReadMyIni = NG
 
     End Function
@@ -666,12 +635,9 @@ NoIniFile:
 
 #Region " Private Sub saveINIfile_Button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) "
     Private Sub saveINIfile_Button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles saveINIfile_Button.Click
-        Dim strbuf As String
         ClearAllStatusMsg()
-        strbuf = My.Application.Info.DirectoryPath & "\Resources\" & MyIni
-        If (SaveINIfile(strbuf) = OK) Then
-            strbuf = (My.Resources.MSG_INI_SAVED)
-            DispStatusMsg(strbuf)
+        If (SaveINIfile(My.Application.Info.DirectoryPath & "\Resources\" & MyIni) = OK) Then
+            DispStatusMsg(My.Resources.MSG_INI_SAVED)
         End If
     End Sub
 #End Region
@@ -680,7 +646,6 @@ NoIniFile:
     Private Function SaveINIfile(ByRef s As String)
 
         Dim fnum As Short
-        Dim strbuf As String
         On Error GoTo SaveError
 
         fnum = CShort(FreeFile())
@@ -706,8 +671,7 @@ NoIniFile:
 
 SaveError:
         FileClose((fnum))
-        strbuf = (My.Resources.MSG_INI_CANNOT_SAVED)
-        DispStatusMsg(strbuf)
+        DispStatusMsg(My.Resources.MSG_INI_CANNOT_SAVED)
         SaveINIfile = NG
     End Function
 #End Region

@@ -218,7 +218,6 @@ Module ausb
     Function ausb_cntwrt(ByRef lnghDev As Integer, ByRef bytDt() As Byte, ByRef lngCnt As Integer, ByRef bytRdDt() As Byte) As Integer
         Dim lngGetAddress1 As Integer
         Dim lngGetAddress2 As Integer
-        Dim bytReadDt(8) As Byte
 
         lngGetAddress1 = VB_GetAddress(bytDt(0), 1, 1)
         lngGetAddress2 = VB_GetAddress(bytRdDt(0), 1, 1)
