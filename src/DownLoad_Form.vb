@@ -6,8 +6,8 @@ Friend Class DownLoad_Form
     ''' Functions here return OK or NG. ausb_dlwrite results are tested against OK, so any nonzero
     ''' result counts as failure.
     ''' </summary>
-    Private Const OK As Short = 0%
-    Private Const NG As Short = 1%
+    Private Const OK As Short = 0
+    Private Const NG As Short = 1
 #End Region
 
 #Region " Private Const TMOUT "
@@ -91,7 +91,7 @@ Friend Class DownLoad_Form
                 Call MyGlobal.Sleep(500)
                 Application.DoEvents()
                 cnt1 = cnt1 + 1
-            Loop Until cnt1 > 2%
+            Loop Until cnt1 > 2
             Application.DoEvents()
             If (ret = NG) Then
                 MsgBox((My.Resources.MSG_CONFIRM_MODE), (MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation), (My.Resources.MYNAME))
@@ -109,7 +109,7 @@ Friend Class DownLoad_Form
             If (ret = NG) Then Exit For
             ' Block count before the file is sent. The result poll below waits for the count to
             ' rise past this value.
-            set_block_num = CByte((accessStatus / &H10%))
+            set_block_num = CByte(accessStatus / &H10)
             filePath = LoadFilePath & "\" & LoadFileName(i)
 
             DispStatusMsg(My.Resources.ST_FILE_IN_TRANSFER & " / " & LoadFileName(i))
@@ -149,14 +149,14 @@ Friend Class DownLoad_Form
                 ' The status byte packs two fields: the low nibble is the target's state code, and
                 ' the status divided by 16 is a block count. For &H31 the state is 1 and the count
                 ' is 49 / 16 = 3.0625, which CByte makes 3.
-                target_state = CByte(accessStatus And &HF%)
-                block_num = CByte(accessStatus / &H10%)
+                target_state = CByte(accessStatus And &HF)
+                block_num = CByte(accessStatus / &H10)
                 If (ret = OK) Then
-                    If (target_state = &H2%) Then
+                    If (target_state = &H2) Then
                         MsgBox((My.Resources.MSG_ERR_FROM_TARGET), (MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation), (My.Resources.MYNAME))
                         ret = NG
                         GoTo FunctionEND
-                    ElseIf (target_state = &H3%) Then
+                    ElseIf (target_state = &H3) Then
                         Exit Do
                     ElseIf (set_block_num < block_num) Then
                         Exit Do
@@ -172,7 +172,7 @@ Friend Class DownLoad_Form
                     Exit Do
                 End If
                 cnt1 = cnt1 + 1
-            Loop Until cnt1 > 4%
+            Loop Until cnt1 > 4
 
             If (ret = NG) Then
                 MsgBox((My.Resources.MSG_ERR_CHECK_RESULT), (MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation), (My.Resources.MYNAME))
@@ -204,7 +204,7 @@ FunctionEND:
         retcnt = 0
         ' Entry i of LoadFileNameList and LoadFileName(i) must name the same file. ReadMyIni
         ' grows LoadFileName past index 12 when the INI lists more files.
-        For i = 0 To CInt(LoadFileNameList.Items.Count - 1)
+        For i = 0 To LoadFileNameList.Items.Count - 1
             filePath = LoadFilePath & "\" & LoadFileName(i)
             retcnt = retcnt + countFileLine(filePath)
         Next
@@ -348,7 +348,7 @@ ErrorHandler:
         Dim strVer As String = "Other Version"
 
         ' Settings are read from the Resources subfolder, where saveINIfile_Button_Click writes them.
-        myIniName = My.Application.Info.DirectoryPath & "\Resources\" & "DLtool.ini"
+        myIniName = My.Application.Info.DirectoryPath & "\Resources\" & MyIni
 
         ClearAllStatusMsg()
         retcode = ReadMyIni(myIniName, LoadFilePath, Me.LoadFileNameList, Me.LoadFileName, strVer)

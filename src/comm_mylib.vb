@@ -56,7 +56,7 @@ Module comm_mylib
     Public Function StopWatchStart(ByRef getTime As Integer) As Short
         'Description: START Stopwatch
         getTime = GetTickCount()
-        StopWatchStart = 0
+        StopWatchStart = OK
     End Function
 
     ''' <summary>
@@ -84,7 +84,7 @@ Module comm_mylib
     Public Function MilliSecGet(ByRef getTime As Integer) As Short
         'Description: START Stopwatch
         getTime = GetTickCount()
-        MilliSecGet = 0
+        MilliSecGet = OK
     End Function
 
 End Module
