@@ -16,6 +16,16 @@ Friend Class DownLoad_Form
 
 #Region " Private Const MyIni "
     Private Const MyIni As String = "DLtool.ini"
+
+    ''' <summary>
+    ''' The settings file in the Resources subfolder: read at start, written by
+    ''' saveINIfile_Button_Click.
+    ''' </summary>
+    Private ReadOnly Property MyIniPath() As String
+        Get
+            Return My.Application.Info.DirectoryPath & "\Resources\" & MyIni
+        End Get
+    End Property
 #End Region
 
 #Region " Private LoadFilePath As String/Private LoadFileName(12) As String "
@@ -343,15 +353,11 @@ ErrorHandler:
     Private Sub DownLoad_Form_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         Dim retcode As Short
-        Dim myIniName As String
 
         Dim strVer As String = "Other Version"
 
-        ' Settings are read from the Resources subfolder, where saveINIfile_Button_Click writes them.
-        myIniName = My.Application.Info.DirectoryPath & "\Resources\" & MyIni
-
         ClearAllStatusMsg()
-        retcode = ReadMyIni(myIniName, LoadFilePath, Me.LoadFileNameList, Me.LoadFileName, strVer)
+        retcode = ReadMyIni(MyIniPath, LoadFilePath, Me.LoadFileNameList, Me.LoadFileName, strVer)
 
         ' The default name replaces any names the INI read loaded before it failed.
         If (retcode = NG) Then
@@ -636,7 +642,7 @@ NoIniFile:
 #Region " Private Sub saveINIfile_Button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) "
     Private Sub saveINIfile_Button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles saveINIfile_Button.Click
         ClearAllStatusMsg()
-        If (SaveINIfile(My.Application.Info.DirectoryPath & "\Resources\" & MyIni) = OK) Then
+        If (SaveINIfile(MyIniPath) = OK) Then
             DispStatusMsg(My.Resources.MSG_INI_SAVED)
         End If
     End Sub
